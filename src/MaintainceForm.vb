@@ -1,0 +1,6 @@
+''' <summary>
+''' btnRepair returns OK, btnRemove Yes, btnNext Cancel, all set in the designer.
+''' </summary>
+Public Class MaintainceForm
+
+End Class
