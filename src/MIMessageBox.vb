@@ -503,7 +503,7 @@ Public Class MIMessageBox
         ' 0 when it has no text.
         If m_MessageBoxForm.chbMessage.Height > 0 Then m_Top = m_Top + Offset
         For Each m_Control In m_MessageBoxForm.Controls
-            If TypeOf m_Control Is Button Then
+            If TypeOf m_Control Is System.Windows.Forms.Button Then
                 ' This is a reference test against the "" literal from SetDefaultValues. Every
                 ' button gets the same Top, hidden or not, and ResizeForm relies on that.
                 If Not m_Control.Tag Is "" Then m_Control.Visible = True
@@ -543,7 +543,7 @@ Public Class MIMessageBox
 
         '5. Широчина, според бутоните
         For Each m_Control In m_MessageBoxForm.Controls
-            If TypeOf m_Control Is Button Then
+            If TypeOf m_Control Is System.Windows.Forms.Button Then
                 If Not m_Control.Tag Is "" Then
                     ButtonWidth += m_Control.Width + 6
                 End If
@@ -564,7 +564,7 @@ Public Class MIMessageBox
         ' Slot positions assume every visible button has the same width. Example: form 261 wide,
         ' buttons 237 in total and 75 each give slot 2 a left of 12 + 81 - 1 = 92.
         For Each m_Control In m_MessageBoxForm.Controls
-            If TypeOf m_Control Is Button Then
+            If TypeOf m_Control Is System.Windows.Forms.Button Then
                 If Not m_Control.Tag Is "" Then
                     m_Control.Left = CInt((m_MessageBoxForm.Width - ButtonWidth) / 2) + (CInt(m_Control.Tag) - 1) * (6 + m_Control.Width) - 1
                 End If

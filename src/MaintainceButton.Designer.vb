@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MaintainceButton
-    Inherits System.Windows.Forms.Button
+    Inherits Button
 
     'Control overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

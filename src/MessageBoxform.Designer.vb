@@ -31,7 +31,7 @@ Partial Class MessageBoxform
     Friend WithEvents btnRetry As System.Windows.Forms.Button
     Friend WithEvents btnAbort As System.Windows.Forms.Button
     Friend WithEvents lblMessage As System.Windows.Forms.Label
-    Friend WithEvents btnRegistration As Button
+    Friend WithEvents btnRegistration As System.Windows.Forms.Button
 
     'Является обязательной для конструктора форм Windows Forms
     'Для ее изменения используйте программу "Конструктор форм Windows Form".  

@@ -166,10 +166,10 @@ Public Class MessageBoxform
     ''' Buttons with an empty Tag are skipped. The first button whose Tag equals pDefaultButton
     ''' wins, and Nothing is returned when none matches.
     ''' </summary>
-    Private Function GetDefaultButton() As Button
+    Private Function GetDefaultButton() As System.Windows.Forms.Button
         For Each ctrl As Control In Me.Controls
-            If TypeOf ctrl Is Button AndAlso ctrl.Tag.ToString <> "" AndAlso CInt(ctrl.Tag) = MIMessageBox.pDefaultButton Then
-                Return CType(ctrl, Button)
+            If TypeOf ctrl Is System.Windows.Forms.Button AndAlso ctrl.Tag.ToString <> "" AndAlso CInt(ctrl.Tag) = MIMessageBox.pDefaultButton Then
+                Return CType(ctrl, System.Windows.Forms.Button)
             End If
         Next
         Return Nothing

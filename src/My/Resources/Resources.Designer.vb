@@ -264,6 +264,24 @@ Namespace My.Resources
         End Property
         
         '''<summary>
+        '''  Looks up a localized string similar to The SQL user name must be at least 5 characters long..
+        '''</summary>
+        Friend ReadOnly Property strErrorShortUsername() As String
+            Get
+                Return ResourceManager.GetString("strErrorShortUsername", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized string similar to The SQL password must be at least 11 characters long..
+        '''</summary>
+        Friend ReadOnly Property strErrorShortPassword() As String
+            Get
+                Return ResourceManager.GetString("strErrorShortPassword", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
         '''  Looks up a localized string similar to The file is already used by other application..
         '''</summary>
         Friend ReadOnly Property strFileInUse() As String
@@ -368,6 +386,15 @@ Namespace My.Resources
         Friend ReadOnly Property strUninstallError() As String
             Get
                 Return ResourceManager.GetString("strUninstallError", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized string similar to The update code was not accepted. Check the code and try again..
+        '''</summary>
+        Friend ReadOnly Property strUpdateCodeRejected() As String
+            Get
+                Return ResourceManager.GetString("strUpdateCodeRejected", resourceCulture)
             End Get
         End Property
         
