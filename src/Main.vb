@@ -47,6 +47,7 @@ Module Main
     End Enum
 
     Const ERROR_PRODUCT_VERSION As Integer = 1638
+    Const ERROR_INSTALL_USEREXIT As Integer = 1602
     Dim di As Boolean = False
     Dim m_SUPTOInstallationSelected As Boolean = False
     Dim m_SUPTOProduct As SUPTOProduct = SUPTOProduct.None
@@ -134,7 +135,7 @@ Module Main
                         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "Folder", mrg)
                         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "InstallFolder", mrg)
                         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "Driver", entropy)
-                        Return 0
+                        Return RunSetup()
                     Else
                         Return 1
                     End If
@@ -150,14 +151,14 @@ Module Main
                         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "InstallFolder", mrg)
                         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "Driver", entropy)
                     End If
-                    Return 0
+                    Return RunSetup()
                 End If
             Else
                 My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "Folder", mrgR)
                 My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "InstallFolder", mrgR)
                 My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Telbebex\Utility Center", "Driver", en)
 
-                Return 0
+                Return RunSetup()
             End If
 
         Catch ex As Exception
@@ -168,6 +169,103 @@ Module Main
 
             Return 1
         End Try
+    End Function
+
+    ''' <summary>
+    ''' The setup screens after the gate: maintenance when the product is installed, else the install
+    ''' wizard. A screen closed or cancelled ends setup without a change. Returns the exit code.
+    ''' </summary>
+    Private Function RunSetup() As Integer
+        Dim logo As New LogoForm
+        logo.Show()
+        Dim setup As Installer = Installer.Create()
+        logo.Close()
+        If setup Is Nothing Then
+            MIMessageBox.Show(My.Resources.strInitializationError, My.Resources.strProductCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
+            Return 1
+        End If
+
+        If setup.IsInstalled Then
+            Dim installedFolder As String = setup.InstallLocation
+            Select Case New MaintainceForm().ShowDialog()
+                Case DialogResult.OK
+                    Return RunAction(setup, Action.Reinstall, installedFolder, Nothing)
+                Case DialogResult.Yes
+                    Dim cleaner As New InstallFolderCleaner
+                    cleaner.Capture(installedFolder)
+                    Dim result As Integer = RunAction(setup, Action.Uninstall, installedFolder, Nothing)
+                    If result = 0 Then cleaner.Clean()
+                    Return result
+                Case Else
+                    Return 0
+            End Select
+        End If
+
+        If New WelcomeForm().ShowDialog() <> DialogResult.OK Then Return 0
+        If New LicenseForm().ShowDialog() <> DialogResult.OK Then Return 0
+        Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "Telbebex\TRZ Pro")
+        Dim advanced As AdvancedForm = Nothing
+        Select Case New InstallationTypeForm().ShowDialog()
+            Case DialogResult.OK
+            Case DialogResult.Yes
+                advanced = New AdvancedForm
+                advanced.tbPath.Text = folder
+                If advanced.ShowDialog() <> DialogResult.OK Then Return 0
+                folder = advanced.tbPath.Text
+            Case Else
+                Return 0
+        End Select
+        Return RunAction(setup, Action.Install, IO.Path.GetFullPath(folder), advanced)
+    End Function
+
+    ''' <summary>
+    ''' Runs the package action with Main's own steps around it, then, after an install or repair,
+    ''' the custom SQL login and the finish screen. Returns the exit code.
+    ''' </summary>
+    Private Function RunAction(ByVal setup As Installer, ByVal act As Action, ByVal folder As String, ByVal advanced As AdvancedForm) As Integer
+        If act <> Action.Uninstall AndAlso Not IO.File.Exists(Installer.PackagePath) Then
+            MIMessageBox.Show(My.Resources.strMissingMSI, My.Resources.strProductCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
+            Return 1
+        End If
+
+        Dim before As System.Action() = {}
+        Dim after As System.Action() = {}
+        If act <> Action.Uninstall Then
+            before = {Sub() RemovePreviousExcelDocuments(folder), Sub() RemovePreviousUserReports(folder)}
+            after = {Sub() ApplyFolderPermissions(folder, ApplicationDataPath()), AddressOf ApplyRegistryPermissions, AddressOf GrantAccessToDeviceTestToolConfig}
+        End If
+
+        Select Case setup.Run(act, folder, before, after)
+            Case 0
+            Case ERROR_INSTALL_USEREXIT
+                Return 1
+            Case ERROR_PRODUCT_VERSION
+                MIMessageBox.Show(My.Resources.strAnotherVersionError, My.Resources.strProductCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
+                Return 1
+            Case Else
+                MIMessageBox.Show(If(act = Action.Uninstall, My.Resources.strUninstallError, My.Resources.strReinstallError), My.Resources.strProductCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
+                Return 1
+        End Select
+        If act = Action.Uninstall Then Return 0
+
+        If advanced IsNot Nothing AndAlso advanced.CreateCustomSQLUser Then
+            Dim sql As New SQLClient(advanced.SQLUsername, advanced.SQLPassword)
+            sql.CreateUser()
+            sql.DisableSystemAdministrator()
+            sql.SetTrigger()
+            sql.Dispose()
+        End If
+
+        Dim finish As New FinishForm
+        finish.ShowDialog()
+        If finish.chbLaunchProduct.Checked Then
+            Try
+                Process.Start(IO.Path.Combine(folder, "Telbebex TRZ.exe"))
+            Catch ex As Exception
+                MIMessageBox.Show(My.Resources.strErrorLaunch, My.Resources.strProductCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
+            End Try
+        End If
+        Return 0
     End Function
 
     Public Sub SetupUILanguage()
