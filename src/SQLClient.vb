@@ -33,7 +33,7 @@ Class SQLClient
             connectionString = "packet size=4096;user id=appuser;password=<SA_PASSWORD_1>;data source=.;persist security info=True;initial catalog=master;Connection Timeout=3"
             If CheckConnection(connectionString) Then Exit Sub
 
-            connectionString = String.Format("packet size=4096;user id={0};password={1};data source=.;persist security info=True;initial catalog=master;Connection Timeout=3", m_SQLUsername, m_SQLPassword)
+            connectionString = String.Format("packet size=4096;user id={0};password={1};data source=.;persist security info=True;initial catalog=master;Connection Timeout=3", sqlUsername, sqlPassword)
             CheckConnection(connectionString)
         Catch ex As Exception
             m_Connection = Nothing
@@ -83,9 +83,10 @@ Class SQLClient
             End Using
             If userExists Then Exit Sub
 
-            ' Brackets are doubled for the [ ] identifiers. The password sits in a string literal,
-            ' so it only needs its quotes doubled.
-            Dim loginName As String = m_SQLUsername.Replace("]", "]]")
+            ' Inside the [ ] identifiers a quote is plain, so the quote doubling is undone there and
+            ' brackets are doubled. The password sits in a string literal, so it only needs its
+            ' quotes doubled.
+            Dim loginName As String = m_SQLUsername.Replace("''", "'").Replace("]", "]]")
             Using cmd As SqlCommand = New SqlCommand(String.Format("CREATE LOGIN [{0}] WITH PASSWORD='{1}', DEFAULT_LANGUAGE=[us_english], CHECK_EXPIRATION=OFF, CHECK_POLICY=OFF", loginName, m_SQLPassword), m_Connection)
                 cmd.ExecuteNonQuery()
             End Using
