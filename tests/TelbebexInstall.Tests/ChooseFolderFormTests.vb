@@ -74,4 +74,18 @@ Public Class ChooseFolderFormTests
             Assert.True(Directory.Exists(Path.Combine(m_Scratch, "Browse", "Target")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CancelLeavesTheAdvancedFolderAsItWas()
+        Using f As New AdvancedForm
+            f.Show()
+            f.tbPath.Text = "Kept"
+            Using script As New UiScript
+                script.OnForm(Of ChooseFolderForm)(Sub(c) c.btnCancel.PerformClick())
+                f.btnBrowse.PerformClick()
+                Assert.True(script.Finished)
+            End Using
+            Assert.Equal("Kept", f.tbPath.Text)
+        End Using
+    End Sub
 End Class
