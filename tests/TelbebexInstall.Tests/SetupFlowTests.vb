@@ -94,25 +94,18 @@ Public Class SetupFlowTests
     End Sub
 
     <Fact>
-    Public Sub MissingPackageIsReportedAndNothingIsInstalled()
-        File.Delete(Installer.PackagePath)
-        Using script As New UiScript
-            Wizard(script).OnForm(Of InstallationTypeForm)(Sub(f) f.btnNext.PerformClick()) _
-                          .OnForm(Of MessageBoxform)(Sub(f) f.btnOK.PerformClick())
-            Assert.Equal(1, Main.Main())
-            Assert.Equal("MessageBoxform: " & Res.strMissingMSI, script.Seen.Last())
-        End Using
-        Assert.Null(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\" & Machine.ProductCode))
-    End Sub
-
-    <Fact>
-    Public Sub UnreadablePackageFailsTheInstallWithItsMessage()
-        File.WriteAllText(Installer.PackagePath, "not a package")
-        Using script As New UiScript
-            Wizard(script).OnForm(Of InstallationTypeForm)(Sub(f) f.btnNext.PerformClick()) _
-                          .OnForm(Of MessageBoxform)(Sub(f) f.btnOK.PerformClick())
-            Assert.Equal(1, Main.Main())
-            Assert.Equal("MessageBoxform: " & Res.strReinstallError, script.Seen.Last())
-        End Using
+    Public Sub MissingOrUnreadablePackageIsReportedAndNothingIsInstalled()
+        For Each problem As KeyValuePair(Of System.Action, String) In {
+                New KeyValuePair(Of System.Action, String)(Sub() File.Delete(Installer.PackagePath), Res.strMissingMSI),
+                New KeyValuePair(Of System.Action, String)(Sub() File.WriteAllText(Installer.PackagePath, "not a package"), Res.strReinstallError)}
+            problem.Key.Invoke()
+            Using script As New UiScript
+                Wizard(script).OnForm(Of InstallationTypeForm)(Sub(f) f.btnNext.PerformClick()) _
+                              .OnForm(Of MessageBoxform)(Sub(f) f.btnOK.PerformClick())
+                Assert.Equal(1, Main.Main())
+                Assert.Equal("MessageBoxform: " & problem.Value, script.Seen.Last())
+            End Using
+            Assert.Null(Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\" & Machine.ProductCode))
+        Next
     End Sub
 End Class
