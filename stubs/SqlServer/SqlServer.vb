@@ -113,12 +113,13 @@ Friend Class Session
                     Case PRELOGIN
                         Send(PreLoginResponse())
                     Case LOGIN7
-                        Dim reply As New MemoryStream
-                        If Not Authenticate(message, reply) Then
-                            Send(reply.ToArray())
+                        Try
+                            Send(Authenticate(message))
+                        Catch ex As SqlError
+                            ' A refused login ends the connection, as SQL Server does.
+                            Send(ErrorReply(ex))
                             Exit Do
-                        End If
-                        Send(reply.ToArray())
+                        End Try
                     Case SQLBATCH
                         Send(Batch(message))
                     Case Else
@@ -194,32 +195,29 @@ Friend Class Session
 #End Region
 
 #Region "Login"
-    Private Function Authenticate(ByVal login As Byte(), ByVal reply As MemoryStream) As Boolean
+    ''' <summary>
+    ''' Checks a LOGIN7 message and returns the login acknowledgement; a refused login raises its
+    ''' SqlError.
+    ''' </summary>
+    Private Function Authenticate(ByVal login As Byte()) As Byte()
         Dim integrated As Boolean = (login(25) And &H80) <> 0
         Dim user As String = LoginText(login, 40)
         Dim password As String = LoginPassword(login)
-        If integrated Then
-            WriteError(reply, New SqlError(18452, 14, "Login failed. The login is from an untrusted domain and cannot be used with Integrated authentication."))
-            WriteDone(reply, DONE_ERROR, 0, 0)
-            Return False
-        End If
+        If integrated Then Throw New SqlError(18452, 14, "Login failed. The login is from an untrusted domain and cannot be used with Integrated authentication.")
 
         SyncLock m_Server
             Dim account As Server.Login = Nothing
             If Not m_Server.Logins.TryGetValue(user, account) OrElse account.Password <> password Then
-                WriteError(reply, New SqlError(18456, 14, String.Format("Login failed for user '{0}'.", user)))
-                WriteDone(reply, DONE_ERROR, 0, 0)
-                Return False
+                Throw New SqlError(18456, 14, String.Format("Login failed for user '{0}'.", user))
             End If
             If Not account.Enabled Then
-                WriteError(reply, New SqlError(18470, 14, String.Format("Login failed for user '{0}'. Reason: The account is disabled.", user)))
-                WriteDone(reply, DONE_ERROR, 0, 0)
-                Return False
+                Throw New SqlError(18470, 14, String.Format("Login failed for user '{0}'. Reason: The account is disabled.", user))
             End If
             m_Login = m_Server.Logins.Keys.First(Function(k) String.Equals(k, user, StringComparison.OrdinalIgnoreCase))
             Console.WriteLine("session: {0} logged in", m_Login)
         End SyncLock
 
+        Dim reply As New MemoryStream
         ' ENVCHANGE: database master.
         Dim env As New MemoryStream
         env.WriteByte(1)
@@ -234,7 +232,7 @@ Friend Class Session
         ack.Write({15, 0, 0, 0}, 0, 4)
         WriteToken(reply, &HAD, ack.ToArray())
         WriteDone(reply, 0, 0, 0)
-        Return True
+        Return reply.ToArray()
     End Function
 
     ''' <summary>
@@ -280,8 +278,7 @@ Friend Class Session
                 End If
             End SyncLock
         Catch ex As SqlError
-            WriteError(reply, ex)
-            WriteDone(reply, DONE_ERROR, 0, 0)
+            Return ErrorReply(ex)
         End Try
         Return reply.ToArray()
     End Function
@@ -298,6 +295,16 @@ Friend Class Session
         reply.WriteByte(CByte(text.Length))
         reply.Write(Encoding.Unicode.GetBytes(text), 0, text.Length * 2)
     End Sub
+
+    ''' <summary>
+    ''' The ERROR token for err, then DONE with the error status.
+    ''' </summary>
+    Private Shared Function ErrorReply(ByVal err As SqlError) As Byte()
+        Dim reply As New MemoryStream
+        WriteError(reply, err)
+        WriteDone(reply, DONE_ERROR, 0, 0)
+        Return reply.ToArray()
+    End Function
 
     Private Shared Sub WriteError(ByVal reply As Stream, ByVal err As SqlError)
         Dim data As New MemoryStream
