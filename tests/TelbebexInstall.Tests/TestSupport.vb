@@ -5,8 +5,8 @@ Imports System.IO.Compression
 ''' <summary>
 ''' Drives the program's modal screens: each step waits for an open form of its type and acts on
 ''' it from the message loop, so the code under test runs exactly as a user's clicks would make it.
-''' A script that does not move on within the time limit closes every open form, so a broken flow
-''' fails instead of hanging.
+''' A script that does not move on within the time limit, or a form still open that long after the
+''' last step, closes every open form, so a broken flow fails instead of hanging.
 ''' </summary>
 Friend Class UiScript
     Implements IDisposable
@@ -37,9 +37,8 @@ Friend Class UiScript
     End Property
 
     Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
-        If m_Steps.Count = 0 Then Return
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible OrElse f Is m_Pending Then Continue For
+            If m_Steps.Count = 0 OrElse Not f.Visible OrElse f Is m_Pending Then Continue For
             If m_Steps.Peek()(f) Then
                 m_Pending = f
                 Seen.Add(f.GetType().Name & ": " & MessageText(f))
@@ -50,6 +49,7 @@ Friend Class UiScript
         Next
         If (DateTime.Now - m_LastStep).TotalSeconds > 20 Then
             m_Steps.Clear()
+            m_LastStep = DateTime.Now
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                 f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
             Next
