@@ -100,7 +100,7 @@ Friend Class Installer
     Private Const PACKAGE_NAME As String = "Telbebex TRZ Pro.msi"
     Private Const INSTALLSTATE_ABSENT As Integer = 2
     Private Const INSTALLSTATE_DEFAULT As Integer = 5
-    Private Const ERROR_INSTALL_USEREXIT As Integer = 1602
+    Public Const ERROR_INSTALL_USEREXIT As Integer = 1602
 
     Public Shared Event UpdateStatus(ByVal status As String)
 

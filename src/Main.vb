@@ -47,7 +47,6 @@ Module Main
     End Enum
 
     Const ERROR_PRODUCT_VERSION As Integer = 1638
-    Const ERROR_INSTALL_USEREXIT As Integer = 1602
     Dim di As Boolean = False
     Dim m_SUPTOInstallationSelected As Boolean = False
     Dim m_SUPTOProduct As SUPTOProduct = SUPTOProduct.None
@@ -237,7 +236,7 @@ Module Main
 
         Select Case setup.Run(act, folder, before, after)
             Case 0
-            Case ERROR_INSTALL_USEREXIT
+            Case Installer.ERROR_INSTALL_USEREXIT
                 Return 1
             Case ERROR_PRODUCT_VERSION
                 MIMessageBox.Show(My.Resources.strAnotherVersionError, My.Resources.strProductCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)

@@ -4,7 +4,7 @@
 Public Class SetupFlowTests
     Private ReadOnly m_Scratch As String = Machine.Reset()
 
-    Private Shared Function Wizard(ByVal script As UiScript) As UiScript
+    Friend Shared Function Wizard(ByVal script As UiScript) As UiScript
         Return script.OnForm(Of WelcomeForm)(Sub(f) f.btnNext.PerformClick()) _
                      .OnForm(Of LicenseForm)(Sub(f)
                                                  f.chbAccept.Checked = True
@@ -12,7 +12,7 @@ Public Class SetupFlowTests
                                              End Sub)
     End Function
 
-    Private Shared Function Finish(ByVal script As UiScript) As UiScript
+    Friend Shared Function Finish(ByVal script As UiScript) As UiScript
         Return script.OnForm(Of FinishForm)(Sub(f)
                                                 f.chbLaunchProduct.Checked = False
                                                 f.btnInstall.PerformClick()

@@ -41,26 +41,17 @@ Public Class SqlLoginTests
 
     <Fact>
     Public Sub CustomInstallCreatesTheLoginThenASecondRunChangesNothing()
-        Dim scratch As String = Machine.Reset()
+        Machine.Reset()
         StartServer()
         Using script As New UiScript
-            script.OnForm(Of WelcomeForm)(Sub(f) f.btnNext.PerformClick()) _
-                  .OnForm(Of LicenseForm)(Sub(f)
-                                              f.chbAccept.Checked = True
-                                              f.btnNext.PerformClick()
-                                          End Sub) _
-                  .OnForm(Of InstallationTypeForm)(Sub(f) f.btnCustomize.PerformClick()) _
-                  .OnForm(Of AdvancedForm)(Sub(f)
-                                               f.tbPath.Text = "Chosen"
-                                               f.cbCreateSQLUser.Checked = True
-                                               f.tbSQLUsername.Text = "trz'admin"
-                                               f.tbSQLPassword.Text = "Secret-Pass1"
-                                               f.btnInstall.PerformClick()
-                                           End Sub) _
-                  .OnForm(Of FinishForm)(Sub(f)
-                                             f.chbLaunchProduct.Checked = False
-                                             f.btnInstall.PerformClick()
-                                         End Sub)
+            SetupFlowTests.Finish(SetupFlowTests.Wizard(script).OnForm(Of InstallationTypeForm)(Sub(f) f.btnCustomize.PerformClick()) _
+                                                               .OnForm(Of AdvancedForm)(Sub(f)
+                                                                                            f.tbPath.Text = "Chosen"
+                                                                                            f.cbCreateSQLUser.Checked = True
+                                                                                            f.tbSQLUsername.Text = "trz'admin"
+                                                                                            f.tbSQLPassword.Text = "Secret-Pass1"
+                                                                                            f.btnInstall.PerformClick()
+                                                                                        End Sub))
             Assert.Equal(0, Main.Main())
         End Using
         Assert.Equal({"session: sa logged in",
