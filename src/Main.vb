@@ -492,9 +492,9 @@ Module Main
             For Each directory In dirs
                 Try
                     If oldICacls Then
-                        arg = " """ & directory & """ /grant ""%USERNAME%"":(OI)(CI)(F) /T"
+                        arg = " """ & directory & """ /grant """ & Environment.UserName & """:(OI)(CI)(F) /T"
                     Else
-                        arg = " """ & directory & """ /e /t /p ""%USERNAME%"":F"
+                        arg = " """ & directory & """ /e /t /p """ & Environment.UserName & """:F"
                     End If
 
                     permissions.StartInfo.Arguments = arg
@@ -590,7 +590,7 @@ Module Main
 
             Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Telbebex", _
                                                                          RegistryKeyPermissionCheck.ReadWriteSubTree, _
-                                                                         System.Security.AccessControl.RegistryRights.TakeOwnership)
+                                                                         System.Security.AccessControl.RegistryRights.TakeOwnership Or System.Security.AccessControl.RegistryRights.ReadPermissions Or System.Security.AccessControl.RegistryRights.ChangePermissions)
             If regKey Is Nothing Then
                 rAcc = New System.Security.AccessControl.RegistryAccessRule(userName, _
                                                           System.Security.AccessControl.RegistryRights.FullControl, _
@@ -601,7 +601,7 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Everyone", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.None, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
@@ -609,16 +609,16 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Users", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.None, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
 
                 wSecurity.AddAccessRule(rAcc)
 
-                Registry.LocalMachine.CreateSubKey("Software\Telbebex", RegistryKeyPermissionCheck.ReadWriteSubTree, wSecurity)
+                Registry.LocalMachine.CreateSubKey("Software\Telbebex", RegistryKeyPermissionCheck.ReadWriteSubTree, wSecurity).Close()
             Else
-                wSecurity = regKey.GetAccessControl(System.Security.AccessControl.AccessControlSections.All)
+                wSecurity = regKey.GetAccessControl(System.Security.AccessControl.AccessControlSections.Access)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule(userName, _
                                                           System.Security.AccessControl.RegistryRights.FullControl, _
@@ -629,7 +629,7 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Everyone", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.None, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
@@ -637,22 +637,22 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Users", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.None, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
 
                 wSecurity.AddAccessRule(rAcc)
 
-                Using key As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Telbebex", True)
+                Using key As RegistryKey = regKey
                     key.SetAccessControl(wSecurity)
                 End Using
             End If
 
             regKey = Registry.ClassesRoot.OpenSubKey("XSDI", RegistryKeyPermissionCheck.ReadWriteSubTree, _
-                                                     System.Security.AccessControl.RegistryRights.TakeOwnership)
+                                                     System.Security.AccessControl.RegistryRights.TakeOwnership Or System.Security.AccessControl.RegistryRights.ReadPermissions Or System.Security.AccessControl.RegistryRights.ChangePermissions)
             If (regKey IsNot Nothing) Then
-                wSecurity = regKey.GetAccessControl(System.Security.AccessControl.AccessControlSections.All)
+                wSecurity = regKey.GetAccessControl(System.Security.AccessControl.AccessControlSections.Access)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule(userName, _
                                                           System.Security.AccessControl.RegistryRights.FullControl, _
@@ -663,7 +663,7 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Everyone", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.None, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
@@ -671,22 +671,22 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Users", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.None, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
 
                 wSecurity.AddAccessRule(rAcc)
 
-                Using key As RegistryKey = Registry.ClassesRoot.OpenSubKey("XSDI", True)
+                Using key As RegistryKey = regKey
                     key.SetAccessControl(wSecurity)
                 End Using
             End If
 
             regKey = Registry.ClassesRoot.OpenSubKey("DBSEC", RegistryKeyPermissionCheck.ReadWriteSubTree, _
-                                                     System.Security.AccessControl.RegistryRights.TakeOwnership)
+                                                     System.Security.AccessControl.RegistryRights.TakeOwnership Or System.Security.AccessControl.RegistryRights.ReadPermissions Or System.Security.AccessControl.RegistryRights.ChangePermissions)
             If (regKey IsNot Nothing) Then
-                wSecurity = regKey.GetAccessControl(System.Security.AccessControl.AccessControlSections.All)
+                wSecurity = regKey.GetAccessControl(System.Security.AccessControl.AccessControlSections.Access)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule(userName, _
                                                           System.Security.AccessControl.RegistryRights.FullControl, _
@@ -697,7 +697,7 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Everyone", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.InheritOnly, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
@@ -705,14 +705,14 @@ Module Main
                 wSecurity.AddAccessRule(rAcc)
 
                 rAcc = New System.Security.AccessControl.RegistryAccessRule("Users", _
-                                                          System.Security.AccessControl.RegistryRights.FullControl, _
+                                                          System.Security.AccessControl.RegistryRights.ReadKey, _
                                                           System.Security.AccessControl.InheritanceFlags.ContainerInherit, _
                                                           System.Security.AccessControl.PropagationFlags.InheritOnly, _
                                                           System.Security.AccessControl.AccessControlType.Allow)
 
                 wSecurity.AddAccessRule(rAcc)
 
-                Using key As RegistryKey = Registry.ClassesRoot.OpenSubKey("DBSEC", True)
+                Using key As RegistryKey = regKey
                     key.SetAccessControl(wSecurity)
                 End Using
             End If
@@ -879,7 +879,7 @@ Module Main
                         Case 0
                             Return OSVersion.Windows95
                         Case 10
-                            If .Version.Revision.ToString() = "2222A" Then
+                            If .Version.Build = 2222 Then
                                 Return OSVersion.Windows98SE
                             Else
                                 Return OSVersion.Windows98

@@ -33,8 +33,10 @@ Class SQLClient
             connectionString = "packet size=4096;user id=appuser;password=<SA_PASSWORD_1>;data source=.;persist security info=True;initial catalog=master;Connection Timeout=3"
             If CheckConnection(connectionString) Then Exit Sub
 
-            connectionString = String.Format("packet size=4096;user id={0};password={1};data source=.;persist security info=True;initial catalog=master;Connection Timeout=3", sqlUsername, sqlPassword)
-            CheckConnection(connectionString)
+            Dim builder As New SqlConnectionStringBuilder("packet size=4096;data source=.;persist security info=True;initial catalog=master;Connection Timeout=3")
+            builder.UserID = sqlUsername
+            builder.Password = sqlPassword
+            CheckConnection(builder.ConnectionString)
         Catch ex As Exception
             m_Connection = Nothing
         End Try
@@ -42,8 +44,9 @@ Class SQLClient
 
     Private Function CheckConnection(ByVal connectionString As String) As Boolean
         Try
-            ' Each attempt replaces m_Connection. An open failure is swallowed, and IsConnected
-            ' decides the outcome.
+            ' Each attempt closes and replaces m_Connection. An open failure is swallowed, and
+            ' IsConnected decides the outcome.
+            m_Connection?.Dispose()
             m_Connection = New SqlConnection(connectionString)
             m_Connection.Open()
         Catch ex As Exception
@@ -77,9 +80,9 @@ Class SQLClient
             Dim userExists As Boolean
             Using cmd As SqlCommand = New SqlCommand(String.Format("SELECT 1 FROM sys.server_principals WHERE NAME = '{0}'", m_SQLUsername), m_Connection)
                 ' With no matching row ExecuteScalar gives Nothing, which converts to False. The
-                ' flag is set here whether or not the login already exists.
+                ' flag is set here only when the login already exists; a new one sets it below.
                 userExists = cmd.ExecuteScalar()
-                m_UserCreated = True
+                m_UserCreated = userExists
             End Using
             If userExists Then Exit Sub
 
@@ -105,7 +108,7 @@ Class SQLClient
     End Sub
 
     Friend Sub DisableSystemAdministrator()
-        ' Runs only after CreateUser has completed its existence query on this connection.
+        ' Runs only after CreateUser has found the login or created it with its roles.
         If Not IsConnected() OrElse Not m_UserCreated Then Exit Sub
 
         Try

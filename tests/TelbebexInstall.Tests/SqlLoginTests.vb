@@ -74,6 +74,26 @@ Public Class SqlLoginTests
     End Sub
 
     <Fact>
+    Public Sub AFailedLoginCreationLeavesSaEnabled()
+        StartServer()
+        ' A user of master already holds the chosen name, so CREATE USER fails after the login is made.
+        Using connection As New SqlConnection("data source=.;user id=sa;password=<SA_PASSWORD_1>;initial catalog=master")
+            connection.Open()
+            For Each sql As String In {"CREATE LOGIN [other] WITH PASSWORD='Other-Pass1'", "CREATE USER [trzadmin] FOR LOGIN [other]"}
+                Using cmd As New SqlCommand(sql, connection)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+        Dim client As New SQLClient("trzadmin", "Secret-Pass1")
+        client.CreateUser()
+        client.DisableSystemAdministrator()
+        client.Dispose()
+        Assert.Contains("login trzadmin created", Changes())
+        Assert.DoesNotContain("login sa disabled", Changes())
+    End Sub
+
+    <Fact>
     Public Sub WithNoServerListeningEveryStepReturnsQuietly()
         Dim started As DateTime = DateTime.Now
         Dim client As New SQLClient("trzadmin", "Secret-Pass1")
