@@ -162,9 +162,9 @@ Public Class ChooseFolderForm
                 Else
                     newFolderName = e.Label.ToString
                 End If
-                ' An existing name is rejected and editing restarts, except for the default name
-                ' in any letter case.
-                If newFolderName.ToLower <> "new folder" And Directory.Exists(Path.Combine(Directory.GetCurrentDirectory, newFolderName)) Then
+                ' An existing name is rejected and editing restarts, except for the free name
+                ' proposed by CreateNewFolder in any letter case.
+                If newFolderName.ToLower <> lvFolders.Items(e.Item).Text.ToLower And Directory.Exists(Path.Combine(Directory.GetCurrentDirectory, newFolderName)) Then
                     MIMessageBox.Show(My.Resources.strRenameError, My.Resources.strErrorCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
                     e.CancelEdit = True
                     lvFolders.Items(e.Item).BeginEdit()
@@ -177,6 +177,11 @@ Public Class ChooseFolderForm
                         lvFolders.Items(e.Item).Text = oldName
                         Directory.CreateDirectory(oldName)
                         MIMessageBox.Show(My.Resources.strInvalidCharacters, My.Resources.strErrorCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
+                    Catch ex As Exception When TypeOf ex Is IOException OrElse TypeOf ex Is UnauthorizedAccessException
+                        ' No folder was made, so its item goes too.
+                        e.CancelEdit = True
+                        lvFolders.Items.RemoveAt(e.Item)
+                        MIMessageBox.Show(String.Format(My.Resources.strErrorCreatingFolder, newFolderName), My.Resources.strErrorCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
                     End Try
                     ' Cleared so that the next edit of this list is treated as a rename.
                     createDirectory = False
@@ -230,7 +235,10 @@ Public Class ChooseFolderForm
             Dim ci As ComboItem = CType(cbDrives.Items(e.Index), ComboItem)
             ' The indent string holds only spaces. MeasureTrailingSpaces makes them count toward
             ' the width; without it the indent would measure near zero.
-            Dim tmp As SizeF = e.Graphics.MeasureString(ci.Spaces, cbDrives.Font, 500, New StringFormat(StringFormatFlags.MeasureTrailingSpaces))
+            Dim measureFormat As New StringFormat(StringFormatFlags.MeasureTrailingSpaces)
+            Dim tmp As SizeF = e.Graphics.MeasureString(ci.Spaces, cbDrives.Font, 500, measureFormat)
+            measureFormat.Dispose()
+            Dim textBrush As New SolidBrush(e.ForeColor)
             ' The closed box shows the item trimmed, with its icon at the left edge.
             If Not cbDrives.DroppedDown Then
                 ' A row counts as a drive when both its path and its text contain ":".
@@ -241,11 +249,11 @@ Public Class ChooseFolderForm
                 End If
                 ilCombo.Draw(e.Graphics, e.Bounds.X, e.Bounds.Y, img)
                 ' The text starts 1 pixel after the 16-pixel icon.
-                e.Graphics.DrawString(Trim(ci.Text), cbDrives.Font, New SolidBrush(e.ForeColor), e.Bounds.X + 1 + ilCombo.ImageSize.Width, e.Bounds.Y)
+                e.Graphics.DrawString(Trim(ci.Text), cbDrives.Font, textBrush, e.Bounds.X + 1 + ilCombo.ImageSize.Width, e.Bounds.Y)
             Else
                 If e.Bounds.Y = 3 Then
                     ilCombo.Draw(e.Graphics, e.Bounds.X, e.Bounds.Y, img)
-                    e.Graphics.DrawString(Trim(ci.Text), cbDrives.Font, New SolidBrush(e.ForeColor), e.Bounds.X + 1 + ilCombo.ImageSize.Width, e.Bounds.Y)
+                    e.Graphics.DrawString(Trim(ci.Text), cbDrives.Font, textBrush, e.Bounds.X + 1 + ilCombo.ImageSize.Width, e.Bounds.Y)
                 Else
                     If IsNothing(ci.Spaces) Then
                         If ci.FullPath.IndexOf(":") > -1 And ci.Text.IndexOf(":") > -1 Then
@@ -254,13 +262,14 @@ Public Class ChooseFolderForm
                             img = 1
                         End If
                         ilCombo.Draw(e.Graphics, CInt(e.Bounds.X + 1 + tmp.Width), e.Bounds.Y, img)
-                        e.Graphics.DrawString(ci.Text, cbDrives.Font, New SolidBrush(e.ForeColor), e.Bounds.X + ilCombo.ImageSize.Width, e.Bounds.Y)
+                        e.Graphics.DrawString(ci.Text, cbDrives.Font, textBrush, e.Bounds.X + ilCombo.ImageSize.Width, e.Bounds.Y)
                     Else
                         ilCombo.Draw(e.Graphics, CInt(e.Bounds.X + 1 + tmp.Width - 5), e.Bounds.Y, img)
-                        e.Graphics.DrawString(ci.Text, cbDrives.Font, New SolidBrush(e.ForeColor), e.Bounds.X + ilCombo.ImageSize.Width, e.Bounds.Y)
+                        e.Graphics.DrawString(ci.Text, cbDrives.Font, textBrush, e.Bounds.X + ilCombo.ImageSize.Width, e.Bounds.Y)
                     End If
                 End If
             End If
+            textBrush.Dispose()
             e.DrawFocusRectangle()
         End If
     End Sub
@@ -379,13 +388,17 @@ Public Class ChooseFolderForm
         If Not noupd Then
             lvFolders.Items.Clear()
             Dim item As ListViewItem
-            For Each pth As String In Directory.GetDirectories(startupFolder)
-                item = New ListViewItem
-                item.Text = Path.GetFileName(pth)
-                item.ImageIndex = 0
-                item.BackColor = lvFolders.BackColor
-                lvFolders.Items.Add(item)
-            Next
+            ' A folder the user may not read is shown without subfolders.
+            Try
+                For Each pth As String In Directory.GetDirectories(startupFolder)
+                    item = New ListViewItem
+                    item.Text = Path.GetFileName(pth)
+                    item.ImageIndex = 0
+                    item.BackColor = lvFolders.BackColor
+                    lvFolders.Items.Add(item)
+                Next
+            Catch ex As UnauthorizedAccessException
+            End Try
             lvFolders.SmallImageList = ilFolder
             lvFolders.Focus()
         End If
@@ -427,7 +440,7 @@ Public Class ChooseFolderForm
                 Catch ex As Exception
                     ' A folder that still has contents gets the in-use message; any other failure
                     ' gets the generic message.
-                    If ex.Message.Contains("The directory is not empty") Then
+                    If TypeOf ex Is IOException AndAlso Directory.GetFileSystemEntries(Path.Combine(Directory.GetCurrentDirectory, lvFolders.SelectedItems(0).Text)).Length > 0 Then
                         MIMessageBox.Show(String.Format(My.Resources.strFolderInUse, lvFolders.SelectedItems(0).Text), My.Resources.strWarning, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)
                     Else
                         MIMessageBox.Show(String.Format(My.Resources.strErrorDeleteFolder, lvFolders.SelectedItems(0).Text), My.Resources.strWarning, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Error)

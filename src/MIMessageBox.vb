@@ -337,7 +337,7 @@ Public Class MIMessageBox
                 End If
                 beginstring = i
 
-                LabelGraph = xLabel.CreateGraphics()
+                If LabelGraph Is Nothing Then LabelGraph = xLabel.CreateGraphics()
                 MessageSize = LabelGraph.MeasureString(temps, xLabel.Font)
                 linecount = 1
                 If MessageSize.Width > 500 Then
@@ -378,6 +378,7 @@ Public Class MIMessageBox
         ' Row height is the first character's measured height less 1. Example: with 15 pixel rows,
         ' 3 lines give a height of 42.
         xLabel.Height = (CInt(LabelGraph.MeasureString(CStr(Text(0)), xLabel.Font).Height) - 1) * Count
+        LabelGraph.Dispose()
 
     End Sub
 #End Region
@@ -392,6 +393,7 @@ Public Class MIMessageBox
         xCheckBox.Height = 0
         Dim CheckBoxGraph As Graphics = xCheckBox.CreateGraphics()
         Dim MessageSize As SizeF = CheckBoxGraph.MeasureString(Text, xCheckBox.Font)
+        CheckBoxGraph.Dispose()
         xCheckBox.Width = CInt(MessageSize.Width) + 1
         xCheckBox.Height = CInt(MessageSize.Height)
 

@@ -31,8 +31,7 @@ Public Class MessageBoxform
                 End If
             End If
         Catch ex As Exception
-            ' Returning here also skips loading the icon and setting the default result.
-            Return
+            ' An owner that cannot be set is left out; the icon and default result still follow.
         End Try
 
         'Here try to load and show icon
@@ -84,15 +83,15 @@ Public Class MessageBoxform
                     btnOK_Click(sender, e)
                 End If
             Case "N", "K" 'No
-                btnNo_Click(sender, e)
+                If btnNo.Visible Then btnNo_Click(sender, e)
             Case "C", "F" 'Cancel and skip (fotografirane)
-                btnCancel_Click(sender, e)
+                If btnCancel.Visible Then btnCancel_Click(sender, e)
             Case "A" 'Abort
-                btnAbort_Click(sender, e)
+                If btnAbort.Visible Then btnAbort_Click(sender, e)
             Case "R" 'Retry
-                btnRetry_Click(sender, e)
+                If btnRetry.Visible Then btnRetry_Click(sender, e)
             Case "I" 'Ignore
-                btnIgnore_Click(sender, e)
+                If btnIgnore.Visible Then btnIgnore_Click(sender, e)
         End Select
     End Sub
 

@@ -33,6 +33,19 @@ Public Class ChooseFolderFormTests
     End Sub
 
     <Fact>
+    Public Sub ANewFolderThatCannotBeCreatedIsReportedAndLeftOut()
+        Using f As ChooseFolderForm = OpenChooser()
+            File.WriteAllText(Path.Combine(m_Scratch, "Browse", "Notes"), "")
+            Using script As New UiScript
+                script.OnForm(Of MessageBoxform)(Sub(m) m.btnOK.PerformClick())
+                NewFolder(f, "Notes")
+                Assert.Equal("MessageBoxform: " & String.Format(Res.strErrorCreatingFolder, "Notes"), script.Seen(0))
+            End Using
+            Assert.Empty(f.lvFolders.Items)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RenameMovesTheFolderAndDeleteAsksBeforeRemovingIt()
         Using f As ChooseFolderForm = OpenChooser()
             Dim item As ListViewItem = NewFolder(f, "New Folder")

@@ -34,6 +34,27 @@ Public Class MessageBoxTests
         Next
         Assert.Equal(New Box.DialogResult() {Box.DialogResult.Cancel, Box.DialogResult.Yes, Box.DialogResult.No, Box.DialogResult.Cancel}, results.ToArray())
 
+        ' A letter whose button the box does not show is ignored.
+        Using script As New UiScript
+            script.OnForm(Of MessageBoxform)(Sub(f)
+                                                 PressKey(f, Keys.N)
+                                                 PressKey(f, Keys.Escape)
+                                             End Sub)
+            Assert.Equal(Box.DialogResult.OK, Box.Show("Saved.", "Info", Box.MIMessageBoxButtons.OK))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnOwnerThatCannotBeSetStillGivesTheIconAndTheDefaultResult()
+        Using script As New UiScript
+            script.OnForm(Of MessageBoxform)(Sub(f)
+                                                 Using picture As New Drawing.Bitmap(f.Width, f.Height)
+                                                     f.DrawToBitmap(picture, New Drawing.Rectangle(Drawing.Point.Empty, picture.Size))
+                                                 End Using
+                                                 PressKey(f, Keys.Escape)
+                                             End Sub)
+            Assert.Equal(Box.DialogResult.OK, Box.Show("Saved.", "Info", Box.MIMessageBoxButtons.OK, Box.MIMessageBoxIcon.Information, True, "not a form"))
+        End Using
     End Sub
 
     <Fact>
