@@ -101,7 +101,7 @@ Public Class Button
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseUp(e)
         If e.Button = MouseButtons.Left Then
-            Style = Style Xor ControlStyle.Pressed
+            Style = Style And Not ControlStyle.Pressed
         End If
         Invalidate()
     End Sub
@@ -116,7 +116,7 @@ Public Class Button
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
         MyBase.OnKeyUp(e)
         If e.KeyCode = Keys.Space Then
-            Style = Style Xor ControlStyle.Pressed
+            Style = Style And Not ControlStyle.Pressed
         End If
         Invalidate()
     End Sub
@@ -154,6 +154,7 @@ Public Class Button
         Dim b As SolidBrush
         Dim imgattr As New Imaging.ImageAttributes
         Dim cm As New Drawing.Imaging.ColorMatrix
+        Dim skin As Bitmap = GetControlSkin()
         ' Painting starts the fades. Hover starts the highlight, and once tmp_R has reached
         ' R_value, losing hover starts the dim. Each tick invalidates, which runs this again.
         If Style And ControlStyle.Hover Then
@@ -167,11 +168,11 @@ Public Class Button
             If Style And ControlStyle.Hover Then
                 If Style And ControlStyle.Pressed Then
                     ' Pressed while hovered draws with empty attributes, so no tint is applied.
-                    ControlGraphics.DrawImage(GetControlSkin(), New Rectangle(0, 0, Me.Width, Me.Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgattr)
+                    ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Me.Width, Me.Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgattr)
                 Else
                     ' Adds the current tint offsets held in cmNormal.
                     imgattr.SetColorMatrix(cmNormal, Imaging.ColorMatrixFlag.Default, Imaging.ColorAdjustType.Default) ''Dimlight
-                    ControlGraphics.DrawImage(GetControlSkin(),
+                    ControlGraphics.DrawImage(skin,
                                           New Rectangle(0, 0, Me.Width, Me.Height),
                                          0, 0, Width, Height, GraphicsUnit.Pixel, imgattr) ''Dimlight
                 End If
@@ -183,10 +184,10 @@ Public Class Button
                     imgattr.SetColorMatrix(cmNormal, Imaging.ColorMatrixFlag.Default, Imaging.ColorAdjustType.Default) ''Dimlight
                 End If
                 If Style And ControlStyle.Pressed Then
-                    ControlGraphics.DrawImage(GetControlSkin(), New Rectangle(0, 0, Me.Width, Me.Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgattr)
+                    ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Me.Width, Me.Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgattr)
 
                 Else
-                    ControlGraphics.DrawImage(GetControlSkin(),
+                    ControlGraphics.DrawImage(skin,
                                               New Rectangle(0, 0, Me.Width, Me.Height),
                                               0, 0, Width, Height, GraphicsUnit.Pixel, imgattr)
                 End If
@@ -207,12 +208,14 @@ Public Class Button
                     ControlGraphics.DrawImage(Me.Image, x, y, Me.Image.Size.Width, Me.Image.Size.Height)
                 End If
                 ' When both Image and ImageList are set, both are drawn, centred on top of each
-                ' other. ImageIndex must be a valid index into the list whenever ImageList is set.
-                If Not IsNothing(Me.ImageList) Then
+                ' other. The list image is drawn here only when ImageIndex chooses it; one chosen by
+                ' ImageKey comes through Image.
+                If Not IsNothing(Me.ImageList) AndAlso Me.ImageIndex >= 0 Then
                     Dim listImage As Image = Me.ImageList.Images(Me.ImageIndex)
                     Dim x As Integer = CInt((Me.Width - listImage.Size.Width) / 2) + 1
                     Dim y As Integer = CInt((Me.Height - listImage.Size.Height) / 2) + 1
                     ControlGraphics.DrawImage(listImage, x, y, listImage.Size.Width, listImage.Size.Height)
+                    listImage.Dispose()
                 End If
             Else
                 ControlGraphics.DrawString(Text, Font, b,
@@ -223,11 +226,12 @@ Public Class Button
                     Dim y As Integer = (Me.Height - Me.Image.Size.Height) / 2
                     ControlGraphics.DrawImage(Me.Image, x, y, Me.Image.Size.Width, Me.Image.Size.Height)
                 End If
-                If Not IsNothing(Me.ImageList) Then
+                If Not IsNothing(Me.ImageList) AndAlso Me.ImageIndex >= 0 Then
                     Dim listImage As Image = Me.ImageList.Images(Me.ImageIndex)
                     Dim x As Integer = (Me.Width - listImage.Size.Width) / 2
                     Dim y As Integer = (Me.Height - listImage.Size.Height) / 2
                     ControlGraphics.DrawImage(listImage, x, y, listImage.Size.Width, listImage.Size.Height)
+                    listImage.Dispose()
                 End If
             End If
             If Style And ControlStyle.Selected Then
@@ -247,7 +251,7 @@ Public Class Button
             cm.Matrix33 = 0.5
 
             imgattr.SetColorMatrix(cm, Imaging.ColorMatrixFlag.Default, Imaging.ColorAdjustType.Default)
-            ControlGraphics.DrawImage(GetControlSkin(),
+            ControlGraphics.DrawImage(skin,
                                           New Rectangle(0, 0, Me.Width, Me.Height),
                                          0, 0, Width, Height, GraphicsUnit.Pixel, imgattr)
             b = New SolidBrush(m_ControlDisabledColor)
@@ -259,11 +263,12 @@ Public Class Button
                 Dim y As Integer = (Me.Height - Me.Image.Size.Height) / 2
                 ControlGraphics.DrawImage(Me.Image, x, y, Me.Image.Size.Width, Me.Image.Size.Height)
             End If
-            If Not IsNothing(Me.ImageList) Then
+            If Not IsNothing(Me.ImageList) AndAlso Me.ImageIndex >= 0 Then
                 Dim listImage As Image = Me.ImageList.Images(Me.ImageIndex)
                 Dim x As Integer = (Me.Width - listImage.Size.Width) / 2
                 Dim y As Integer = (Me.Height - listImage.Size.Height) / 2
                 ControlGraphics.DrawImage(listImage, x, y, listImage.Size.Width, listImage.Size.Height)
+                listImage.Dispose()
             End If
         End If
 
@@ -271,6 +276,8 @@ Public Class Button
         cm = Nothing
         ' b is set on both branches, so it is never Nothing here.
         b.Dispose()
+        skin.Dispose()
+        imgattr.Dispose()
 
     End Sub
     ''' <summary>
@@ -373,7 +380,9 @@ Public Class Button
         If (parts(partIndex).Width <> partWidth) Or _
            (parts(partIndex).Height <> partHeight) Then
             ' Paint a resized edge:
-            grResult.DrawImage(GetResizedElement(parts(partIndex), partWidth, partHeight), pointOffX, pointOffY, partWidth, partHeight)
+            Using resized As Bitmap = GetResizedElement(parts(partIndex), partWidth, partHeight)
+                grResult.DrawImage(resized, pointOffX, pointOffY, partWidth, partHeight)
+            End Using
         Else
             ' Paint the corner as is:
             grResult.DrawImage(parts(partIndex), pointOffX, pointOffY, parts(partIndex).Width, parts(partIndex).Height)

@@ -113,7 +113,7 @@ Partial Public Class InstallButton
    Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
       MyBase.OnMouseUp(e)
       If e.Button = MouseButtons.Left Then
-         Style = Style Xor ControlStyle.Pressed
+         Style = Style And Not ControlStyle.Pressed
       End If
       Me.Invalidate()
    End Sub
@@ -132,7 +132,7 @@ Partial Public Class InstallButton
    Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
       MyBase.OnKeyUp(e)
       If e.KeyCode = Keys.Space Then
-         Style = Style Xor ControlStyle.Pressed
+         Style = Style And Not ControlStyle.Pressed
       End If
       Me.Invalidate()
    End Sub
@@ -184,6 +184,7 @@ Partial Public Class InstallButton
       Dim myBrush As SolidBrush
       Dim imgAttributes As New ImageAttributes
       Dim MyColorMatrix As New ColorMatrix
+      Dim skin As Bitmap = GetControlSkin()
 
       ' Painting also drives the fade. Hover starts the highlight timer. Once hover ends with the
       ' glow at or past R_value, the dim timer starts. Each tick invalidates, which repaints and
@@ -200,14 +201,14 @@ Partial Public Class InstallButton
          If (Style And ControlStyle.Hover) = ControlStyle.Hover Then
             If (Style And ControlStyle.Pressed) = ControlStyle.Pressed Then
                'button
-               ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
+               ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                '/button
             Else
                ' cmNormal's last row adds tmp_R/255, tmp_G/255 and tmp_B/255 to every pixel's
                ' colour channels, which tints the face.
                imgAttributes.SetColorMatrix(cmNormal, ColorMatrixFlag.Default, ColorAdjustType.Default)
                'button
-               ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
+               ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                '/button
             End If
 
@@ -220,11 +221,11 @@ Partial Public Class InstallButton
             End If
             If (Style And ControlStyle.Pressed) = ControlStyle.Pressed Then
                'button
-               ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
+               ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                '/button
             Else
                'button
-               ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
+               ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                '/button
             End If
          End If
@@ -236,18 +237,20 @@ Partial Public Class InstallButton
             If Not IsNothing(Image) Then
                ControlGraphics.DrawImage(Image, CInt((Width - Image.Size.Width) / 2) + 1, CInt((Height - Image.Size.Height) / 2) + 1, Image.Size.Width, Image.Size.Height)
             End If
-            If Not IsNothing(ImageList) Then
+            If Not IsNothing(ImageList) AndAlso ImageIndex >= 0 Then
                Dim newImage As Image = ImageList.Images(ImageIndex)
                ControlGraphics.DrawImage(newImage, CInt((Width - newImage.Size.Width) / 2) + 1, CInt((Height - newImage.Size.Height) / 2) + 1, newImage.Size.Width, newImage.Size.Height)
+               newImage.Dispose()
             End If
          Else
             ControlGraphics.DrawString(Text, Font, myBrush, New PointF((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2, (Height - ControlGraphics.MeasureString(Text, Font).Height) / 2))
             If Not IsNothing(Image) Then
                ControlGraphics.DrawImage(Image, CInt((Width - Image.Size.Width) / 2), CInt((Height - Image.Size.Height) / 2), Image.Size.Width, Image.Size.Height)
             End If
-            If Not IsNothing(ImageList) Then
+            If Not IsNothing(ImageList) AndAlso ImageIndex >= 0 Then
                Dim newImage As Image = ImageList.Images(ImageIndex)
                ControlGraphics.DrawImage(newImage, CInt((Width - newImage.Size.Width) / 2), CInt((Height - newImage.Size.Height) / 2), newImage.Size.Width, newImage.Size.Height)
+               newImage.Dispose()
             End If
          End If
 
@@ -267,7 +270,7 @@ Partial Public Class InstallButton
          MyColorMatrix.Matrix33 = 0.5
          imgAttributes.SetColorMatrix(MyColorMatrix, ColorMatrixFlag.Default, ColorAdjustType.Default)
          'button
-         ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
+         ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
          '/button
 
          myBrush = New SolidBrush(m_ControlDisabledColor)
@@ -275,15 +278,18 @@ Partial Public Class InstallButton
          If Not IsNothing(Image) Then
             ControlGraphics.DrawImage(Image, CInt((Width - Image.Size.Width) / 2), CInt((Height - Image.Size.Height) / 2), Image.Size.Width, Image.Size.Height)
          End If
-         If Not IsNothing(ImageList) Then
+         If Not IsNothing(ImageList) AndAlso ImageIndex >= 0 Then
             Dim newImage As Image = ImageList.Images(ImageIndex)
             ControlGraphics.DrawImage(newImage, CInt((Width - newImage.Size.Width) / 2), CInt((Height - newImage.Size.Height) / 2), newImage.Size.Width, newImage.Size.Height)
+            newImage.Dispose()
          End If
 
       End If
       MyColorMatrix = Nothing
       ' Both branches above assign myBrush, so it is set here.
       myBrush.Dispose()
+      skin.Dispose()
+      imgAttributes.Dispose()
 
    End Sub
 
@@ -398,7 +404,9 @@ Partial Public Class InstallButton
       If parts(partIndex).Width <> partWidth Or parts(partIndex).Height <> partHeight Then
          ' Only tiles whose size differs from their slot are stretched. A tile that already fits
          ' is drawn as is.
-         grResult.DrawImage(GetResizedElement(parts(partIndex), partWidth, partHeight), partX, partY, partWidth, partHeight)
+         Using resized As Bitmap = GetResizedElement(parts(partIndex), partWidth, partHeight)
+            grResult.DrawImage(resized, partX, partY, partWidth, partHeight)
+         End Using
       Else
          grResult.DrawImage(parts(partIndex), partX, partY, parts(partIndex).Width, parts(partIndex).Height)
       End If

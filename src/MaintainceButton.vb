@@ -139,9 +139,7 @@ Public Class MaintainceButton
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseUp(e)
         If e.Button = MouseButtons.Left Then
-            ' Xor toggles the bit, so this clears Pressed only if a matching left-button press set
-            ' it.
-            Style = Style Xor ControlStyle.Pressed
+            Style = Style And Not ControlStyle.Pressed
         End If
         Invalidate()
     End Sub
@@ -164,7 +162,7 @@ Public Class MaintainceButton
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
         MyBase.OnKeyUp(e)
         If e.KeyCode = Keys.Space Then
-            Style = Style Xor ControlStyle.Pressed
+            Style = Style And Not ControlStyle.Pressed
         End If
         Invalidate()
     End Sub
@@ -237,6 +235,7 @@ Public Class MaintainceButton
 
         Dim NewColorMatrix As New ImageAttributes()
         Dim ColorMatrix As New ColorMatrix()
+        Dim skin As Bitmap = GetControlSkin()
 
         ' Painting drives the fade: every repaint starts or stops the timers, and each tick
         ' invalidates, which repaints. Dimming starts only once tmp_R has reached R_value; before
@@ -258,12 +257,12 @@ Public Class MaintainceButton
                 ' without the hover glow.
                 If (Style And ControlStyle.Pressed) = ControlStyle.Pressed Then ' The control is pressed
                     ' Draw the control's PRESSED SKIN.
-                    ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), _
+                    ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
                     0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
                 Else
                     ' Draw the control's HOVER SKIN.
                     NewColorMatrix.SetColorMatrix(cmNormal, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
-                    ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), _
+                    ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
                     0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
                 End If
 
@@ -280,10 +279,10 @@ Public Class MaintainceButton
                 End If
                 '  Draw the control's ENABLED SKIN.
                 If (Style And ControlStyle.Pressed) = ControlStyle.Pressed Then
-                    ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), _
+                    ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
                     0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
                 Else
-                    ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), _
+                    ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
                     0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
                 End If
             End If
@@ -308,7 +307,7 @@ Public Class MaintainceButton
                 End If
 
                 ' draw glyph 
-                If Not IsNothing(Me.ImageList) Then
+                If Not IsNothing(Me.ImageList) AndAlso Me.ImageIndex >= 0 Then
                     ' The ImageList entry is drawn as well as Image, centred at the same place, so
                     ' both can appear together.
                     Dim glyph As Image = Me.ImageList.Images(Me.ImageIndex)
@@ -316,6 +315,7 @@ Public Class MaintainceButton
                     Dim Y As Integer = CInt((Me.Height - glyph.Size.Height) / 2) + 1
                     ControlGraphics.DrawImage(glyph, X, Y, _
                     glyph.Size.Width, glyph.Size.Height)
+                    glyph.Dispose()
                 End If
             Else
                 ControlGraphics.DrawString(Text, Font, ControlForeColor, _
@@ -331,12 +331,13 @@ Public Class MaintainceButton
                 End If
 
                 ' draw glyph 
-                If Not IsNothing(Me.ImageList) Then
+                If Not IsNothing(Me.ImageList) AndAlso Me.ImageIndex >= 0 Then
                     Dim glyph As Image = Me.ImageList.Images(Me.ImageIndex)
                     Dim X As Integer = CInt((Me.Width - glyph.Size.Width) / 2)
                     Dim Y As Integer = CInt((Me.Height - glyph.Size.Height) / 2)
                     ControlGraphics.DrawImage(glyph, X, Y, _
                     glyph.Size.Width, glyph.Size.Height)
+                    glyph.Dispose()
                 End If
             End If
 
@@ -356,7 +357,7 @@ Public Class MaintainceButton
             ColorMatrix.Matrix33 = 0.5F
             NewColorMatrix.SetColorMatrix(ColorMatrix, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
             '  Draw the control's DISABLED SKIN.
-            ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), _
+            ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
             0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
             '  Draw the control's DISABLED TEXT.        
 
@@ -376,18 +377,21 @@ Public Class MaintainceButton
             End If
 
             ' draw glyph 
-            If Not IsNothing(Me.ImageList) Then
+            If Not IsNothing(Me.ImageList) AndAlso Me.ImageIndex >= 0 Then
                 Dim glyph As Image = Me.ImageList.Images(Me.ImageIndex)
                 Dim X As Integer = CInt((Me.Width - glyph.Size.Width) / 2)
                 Dim Y As Integer = CInt((Me.Height - glyph.Size.Height) / 2)
                 ControlGraphics.DrawImage(glyph, X, Y, _
                 glyph.Size.Width, glyph.Size.Height)
+                glyph.Dispose()
             End If
         End If
 
         ColorMatrix = Nothing
         ' Both branches assign the brush, so it is set by the time it is disposed.
         ControlForeColor.Dispose()
+        skin.Dispose()
+        NewColorMatrix.Dispose()
     End Sub
 
     ''' <summary>
@@ -510,8 +514,9 @@ Public Class MaintainceButton
             grResult.DrawImage(parts(partIndex), partX, partY, _
             parts(partIndex).Width, parts(partIndex).Height)
         Else
-            grResult.DrawImage(GetResizedElement(parts(partIndex), parthWidth, partHeight), _
-            partX, partY, parthWidth, partHeight)
+            Using resized As Bitmap = GetResizedElement(parts(partIndex), parthWidth, partHeight)
+                grResult.DrawImage(resized, partX, partY, parthWidth, partHeight)
+            End Using
         End If
     End Sub
 

@@ -214,7 +214,9 @@ Partial Public Class TabControl
 
         End If
         'paint the background of the control with main skin (the skin of the control itself not the background pic)
-        ControlGraphics.DrawImage(GetControlSkin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttr)
+        Using skin As Bitmap = GetControlSkin()
+            ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), 0, 0, Width, Height, GraphicsUnit.Pixel, imgAttr)
+        End Using
 
         'now draw the tab pages
         Dim iTabCount As Integer = TabCount - 1
@@ -235,6 +237,7 @@ Partial Public Class TabControl
                     Style = (Style Xor ControlStyle.Selected)
                 End If
             End If
+            Dim tabSkin As Bitmap = GetControlSkin(index)
             'if the mouse hover over a tabpages
             If Me.hoverTab Is ctrlTab Then
 
@@ -245,7 +248,7 @@ Partial Public Class TabControl
                 ' The tab skin is built at the tab rectangle's size. Taking only the top Height -
                 ' 5 rows stretches them over the full rectangle and drops the skin's bottom 5
                 ' rows.
-                ControlGraphics.DrawImage(GetControlSkin(index), dstRect, 0, 0, dstRect.Width, dstRect.Height - 5, GraphicsUnit.Pixel, imgAttr)
+                ControlGraphics.DrawImage(tabSkin, dstRect, 0, 0, dstRect.Width, dstRect.Height - 5, GraphicsUnit.Pixel, imgAttr)
 
             Else
 
@@ -257,9 +260,10 @@ Partial Public Class TabControl
 
                 dstRect = GetTabRect(index)
 
-                ControlGraphics.DrawImage(GetControlSkin(index), dstRect, 0, 0, dstRect.Width, dstRect.Height - 5, GraphicsUnit.Pixel)
+                ControlGraphics.DrawImage(tabSkin, dstRect, 0, 0, dstRect.Width, dstRect.Height - 5, GraphicsUnit.Pixel)
 
             End If
+            tabSkin.Dispose()
 
 
             txtBounds.X = GetTabRect(index).X
@@ -270,7 +274,9 @@ Partial Public Class TabControl
             'check if the tabpage has an icon assigned
             If Not (ImageList Is Nothing) AndAlso (ctrlTab.ImageIndex >= 0) Then
 
-                Dim iconBmp As New Drawing.Bitmap(ImageList.Images(ctrlTab.ImageIndex))
+                Dim listImage As Image = ImageList.Images(ctrlTab.ImageIndex)
+                Dim iconBmp As New Drawing.Bitmap(listImage)
+                listImage.Dispose()
                 Dim iconRect As New Drawing.Rectangle(0, 0, iconBmp.Width, iconBmp.Height)
                 ' Centres the icon vertically, 5 pixels in from the left. A 24-pixel tab with a
                 ' 16-pixel icon puts it 4 pixels down.
@@ -305,10 +311,12 @@ Partial Public Class TabControl
                 ' BackColor.
                 ControlPaint.DrawStringDisabled(ControlGraphics, ctrlTab.Text, Me.Font, Me.BackColor, txtBounds, fmText)
             End If
+            fmText.Dispose()
         Next
 
         cm1 = Nothing
         BrushBackColor.Dispose()
+        imgAttr.Dispose()
 
     End Sub
 
@@ -394,7 +402,9 @@ Partial Public Class TabControl
         If partHeight <= 0 Then partHeight = 1
 
         If parts(partIndex).Width <> partWidth Or parts(partIndex).Height <> partHeight Then
-            grResult.DrawImage(GetResizedElement(parts(partIndex), partWidth, partHeight), partX, partY, partWidth, partHeight)
+            Using resized As Bitmap = GetResizedElement(parts(partIndex), partWidth, partHeight)
+                grResult.DrawImage(resized, partX, partY, partWidth, partHeight)
+            End Using
         Else
             grResult.DrawImage(parts(partIndex), partX, partY, parts(partIndex).Width, parts(partIndex).Height)
         End If
@@ -434,7 +444,9 @@ Partial Public Class TabControl
         If partHeight <= 0 Then partHeight = 1
 
         If parts(partIndex).Width <> partWidth Or parts(partIndex).Height <> partHeight Then
-            grResult.DrawImage(GetResizedElement(parts(partIndex), partWidth, partHeight), partX, partY, partWidth, partHeight)
+            Using resized As Bitmap = GetResizedElement(parts(partIndex), partWidth, partHeight)
+                grResult.DrawImage(resized, partX, partY, partWidth, partHeight)
+            End Using
         Else
             grResult.DrawImage(parts(partIndex), partX, partY, parts(partIndex).Width, parts(partIndex).Height)
         End If
