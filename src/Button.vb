@@ -198,8 +198,8 @@ Public Class Button
                 ' Pressed text and images move 1 pixel right and down to look pushed in. For
                 ' example, width 100 and text 40 wide gives x = 31 instead of 30.
                 ControlGraphics.DrawString(Text, Font, b,
-                                           New PointF(CSng((Me.Width - ControlGraphics.MeasureString(Text, Font).Width) / 2 + 1),
-                                                      CSng((Me.Height - ControlGraphics.MeasureString(Text, Font).Height) / 2) + 1))
+                                           New PointF((Me.Width - ControlGraphics.MeasureString(Text, Font).Width) / 2 + 1,
+                                                      (Me.Height - ControlGraphics.MeasureString(Text, Font).Height) / 2 + 1))
                 If Not IsNothing(Me.Image) Then
                     ' VB's / yields a Double and CInt rounds halves to even, so (75 - 16) / 2 =
                     ' 29.5 becomes 30, then 31 with the pressed offset.
@@ -219,8 +219,8 @@ Public Class Button
                 End If
             Else
                 ControlGraphics.DrawString(Text, Font, b,
-                                           New PointF(CSng((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2),
-                                                      CSng((Height - ControlGraphics.MeasureString(Text, Font).Height) / 2)))
+                                           New PointF((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2,
+                                                      (Height - ControlGraphics.MeasureString(Text, Font).Height) / 2))
                 If Not IsNothing(Me.Image) Then
                     Dim x As Integer = (Me.Width - Me.Image.Size.Width) / 2
                     Dim y As Integer = (Me.Height - Me.Image.Size.Height) / 2
@@ -334,13 +334,13 @@ Public Class Button
         ' The center bitmap (# 4) is painted fully. The corners (# 6, 8, 0 and 2)
         ' are _not_ resized.
         '=============================================================
-        Dim bmDummy As New Bitmap(Me.Width, Me.Height)
-        Dim grControl As Graphics = Graphics.FromImage(bmDummy)
+        Dim bmResult As New Bitmap(Me.Width, Me.Height)
+        Dim grControl As Graphics = Graphics.FromImage(bmResult)
         For Index As Int32 = 0 To 8
             DrawPart(Index, Parts, grControl)
         Next
         grControl.Dispose()
-        Return bmDummy
+        Return bmResult
     End Function
     Private Sub DrawPart(ByVal partIndex As Int32, ByVal parts() As Bitmap, ByVal grResult As Graphics)
         Dim pointOffX As Int32, pointOffY As Int32
@@ -425,10 +425,10 @@ Public Class Button
 
         End If
 
-        Dim srng = tmp_R / 255
-        Dim sbng = tmp_G / 255
-        Dim srbg = tmp_B / 255
-        Dim sag = 0
+        Dim redOffset = tmp_R / 255
+        Dim greenOffset = tmp_G / 255
+        Dim blueOffset = tmp_B / 255
+        Dim alphaOffset = 0
 
 
         ' The fifth row is the translation row and adds these values to red, green and blue on the
@@ -438,7 +438,7 @@ Public Class Button
                                                        New Single() {0, 1.0F, 0, 0, 0},
                                                        New Single() {0, 0, 1.0F, 0, 0},
                                                        New Single() {0, 0, 0, 1.0F, 0},
-                                                       New Single() {srng, sbng, srbg, sag, 1.0F}})
+                                                       New Single() {redOffset, greenOffset, blueOffset, alphaOffset, 1.0F}})
         Invalidate()
     End Sub
     Private Sub Dimlight(ByVal myObject As Object, ByVal myEventArgs As EventArgs) Handles DimLightTimer.Tick
@@ -455,10 +455,10 @@ Public Class Button
 
         End If
 
-        Dim srng = tmp_R / 255
-        Dim sbng = tmp_G / 255
-        Dim srbg = tmp_B / 255
-        Dim sag = 0
+        Dim redOffset = tmp_R / 255
+        Dim greenOffset = tmp_G / 255
+        Dim blueOffset = tmp_B / 255
+        Dim alphaOffset = 0
 
 
         cmNormal = New Drawing.Imaging.ColorMatrix(New Single()() _
@@ -466,7 +466,7 @@ Public Class Button
                                                        New Single() {0, 1.0F, 0, 0, 0},
                                                        New Single() {0, 0, 1.0F, 0, 0},
                                                        New Single() {0, 0, 0, 1.0F, 0},
-                                                       New Single() {srng, sbng, srbg, sag, 1.0F}})
+                                                       New Single() {redOffset, greenOffset, blueOffset, alphaOffset, 1.0F}})
         Invalidate()
     End Sub
 End Class

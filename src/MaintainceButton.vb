@@ -233,7 +233,7 @@ Public Class MaintainceButton
 
         Dim ControlForeColor As SolidBrush
 
-        Dim NewColorMatrix As New ImageAttributes()
+        Dim imgAttributes As New ImageAttributes()
         Dim ColorMatrix As New ColorMatrix()
         Dim skin As Bitmap = GetControlSkin()
 
@@ -253,17 +253,17 @@ Public Class MaintainceButton
         If (Style And ControlStyle.Enabled) = ControlStyle.Enabled Then ' The control is enabled 
 
             If (Style And ControlStyle.Hover) = ControlStyle.Hover Then ' The cursor is on control
-                ' This branch never sets a matrix on NewColorMatrix, so the pressed skin is drawn
+                ' This branch never sets a matrix on imgAttributes, so the pressed skin is drawn
                 ' without the hover glow.
                 If (Style And ControlStyle.Pressed) = ControlStyle.Pressed Then ' The control is pressed
                     ' Draw the control's PRESSED SKIN.
                     ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
-                    0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
+                    0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                 Else
                     ' Draw the control's HOVER SKIN.
-                    NewColorMatrix.SetColorMatrix(cmNormal, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
+                    imgAttributes.SetColorMatrix(cmNormal, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
                     ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
-                    0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
+                    0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                 End If
 
             Else ' The cursor is not in the control's client area
@@ -271,19 +271,19 @@ Public Class MaintainceButton
 
 
                 If tmp_R = R_value Then
-                    NewColorMatrix.ClearColorMatrix()
+                    imgAttributes.ClearColorMatrix()
                 Else
                     ' cmNormal keeps the offsets of the last timer tick, so after the pointer
                     ' leaves the skin fades out step by step while DimLightTimer runs.
-                    NewColorMatrix.SetColorMatrix(cmNormal, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
+                    imgAttributes.SetColorMatrix(cmNormal, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
                 End If
                 '  Draw the control's ENABLED SKIN.
                 If (Style And ControlStyle.Pressed) = ControlStyle.Pressed Then
                     ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
-                    0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
+                    0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                 Else
                     ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
-                    0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
+                    0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
                 End If
             End If
             ControlForeColor = New SolidBrush(m_ForeColor)
@@ -293,8 +293,8 @@ Public Class MaintainceButton
                 ' Text is centred, and pressed content moves 1 pixel right and down. For example,
                 ' a width of 100 and a text width of 40 give x = 30, or 31 when pressed.
                 ControlGraphics.DrawString(Text, Font, ControlForeColor, _
-                New PointF(CSng(((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2.0F) + 1.0F), _
-                CSng(((Height - ControlGraphics.MeasureString(Text, Font).Height) / 2.0F)) + 1.0F))
+                New PointF((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2.0F + 1.0F, _
+                (Height - ControlGraphics.MeasureString(Text, Font).Height) / 2.0F + 1.0F))
 
                 If Not IsNothing(Me.Image) Then
                     ' CInt rounds halves to even. For example, (100 - 15) / 2 = 42.5 gives 42.
@@ -319,8 +319,8 @@ Public Class MaintainceButton
                 End If
             Else
                 ControlGraphics.DrawString(Text, Font, ControlForeColor, _
-                New PointF(CSng(((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2.0F)), _
-                CSng(((Height - ControlGraphics.MeasureString(Text, Font).Height) / 2.0F))))
+                New PointF((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2.0F, _
+                (Height - ControlGraphics.MeasureString(Text, Font).Height) / 2.0F))
                 If Not IsNothing(Me.Image) Then
                     Dim X As Integer = CInt((Me.Width - Me.Image.Size.Width) / 2)
                     Dim Y As Integer = CInt((Me.Height - Me.Image.Size.Height) / 2)
@@ -355,16 +355,16 @@ Public Class MaintainceButton
             ' Matrix33 scales alpha, so the disabled skin is drawn at half opacity. Text and
             ' images drawn after it do not use this matrix.
             ColorMatrix.Matrix33 = 0.5F
-            NewColorMatrix.SetColorMatrix(ColorMatrix, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
+            imgAttributes.SetColorMatrix(ColorMatrix, ColorMatrixFlag.[Default], ColorAdjustType.[Default])
             '  Draw the control's DISABLED SKIN.
             ControlGraphics.DrawImage(skin, New Rectangle(0, 0, Width, Height), _
-            0, 0, Width, Height, GraphicsUnit.Pixel, NewColorMatrix)
+            0, 0, Width, Height, GraphicsUnit.Pixel, imgAttributes)
             '  Draw the control's DISABLED TEXT.        
 
             ControlForeColor = New SolidBrush(m_ControlDisabledColor)
             ControlGraphics.DrawString(Text, Font, ControlForeColor, _
-            New PointF(CSng(((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2.0F)), _
-            CSng(((Height - ControlGraphics.MeasureString(Text, Font).Height) / 2.0F))))
+            New PointF((Width - ControlGraphics.MeasureString(Text, Font).Width) / 2.0F, _
+            (Height - ControlGraphics.MeasureString(Text, Font).Height) / 2.0F))
 
 
             If Not IsNothing(Me.Image) Then
@@ -391,7 +391,7 @@ Public Class MaintainceButton
         ' Both branches assign the brush, so it is set by the time it is disposed.
         ControlForeColor.Dispose()
         skin.Dispose()
-        NewColorMatrix.Dispose()
+        imgAttributes.Dispose()
     End Sub
 
     ''' <summary>
@@ -477,7 +477,7 @@ Public Class MaintainceButton
         End Select
 
         ' Determine the DestY of the part.
-        Dim partY, parthWidth, partHeight As Integer
+        Dim partY, partWidth, partHeight As Integer
 
         Select Case partIndex
             Case 0 To 2
@@ -494,28 +494,28 @@ Public Class MaintainceButton
 
         ' Determine the part's width.
         Select Case partIndex
-            Case 0, 3, 6 : parthWidth = parts(0).Width
+            Case 0, 3, 6 : partWidth = parts(0).Width
             ' The centre column takes what the corners leave. For example, a width of 100 with
             ' corners 5 wide gives 90.
-            Case 1, 4, 7 : parthWidth = Me.Width - parts(0).Width - parts(2).Width
-            Case 2, 5, 8 : parthWidth = parts(2).Width
+            Case 1, 4, 7 : partWidth = Me.Width - parts(0).Width - parts(2).Width
+            Case 2, 5, 8 : partWidth = parts(2).Width
         End Select
 
         ' Be sure that all parts will be painted...
-        If parthWidth <= 0 Then parthWidth = 1
+        If partWidth <= 0 Then partWidth = 1
         ' This and the line above keep both sizes at least 1, because a Bitmap cannot have a zero
         ' or negative size. A control smaller than its corners gets one-pixel middle pieces.
         If partHeight <= 0 Then partHeight = 1
 
         ' Draw the bitmap's parts.
-        If parts(partIndex).Width = parthWidth And parts(partIndex).Height = partHeight Then
+        If parts(partIndex).Width = partWidth And parts(partIndex).Height = partHeight Then
             ' A piece that already has its target size is drawn as is. Only the others are
             ' stretched.
             grResult.DrawImage(parts(partIndex), partX, partY, _
             parts(partIndex).Width, parts(partIndex).Height)
         Else
-            Using resized As Bitmap = GetResizedElement(parts(partIndex), parthWidth, partHeight)
-                grResult.DrawImage(resized, partX, partY, parthWidth, partHeight)
+            Using resized As Bitmap = GetResizedElement(parts(partIndex), partWidth, partHeight)
+                grResult.DrawImage(resized, partX, partY, partWidth, partHeight)
             End Using
         End If
     End Sub

@@ -162,14 +162,11 @@ Partial Public Class TabControl
     ''' </summary>
     Private Function TestTab() As TabPage
 
-        Dim ctrlTab As TabPage
-
         For index As Integer = 0 To TabCount - 1
 
             If Me.GetTabRect(index).Contains(PointToClient(Cursor.Position)) Then
 
-                ctrlTab = Me.TabPages(index)
-                Return ctrlTab
+                Return Me.TabPages(index)
 
             End If
 
@@ -192,7 +189,7 @@ Partial Public Class TabControl
         Dim dstRect As Drawing.Rectangle
 
         ' This brush is used for captions, and its colour is replaced before each DrawString.
-        Dim BrushBackColor As New SolidBrush(BackColor)
+        Dim textBrush As New SolidBrush(BackColor)
         'if the mouse hover
         If (Style And ControlStyle.Hover) = ControlStyle.Hover Then
             ' While the pointer is over the control at full highlight, each Highlight tick stops
@@ -300,12 +297,12 @@ Partial Public Class TabControl
             fmText.HotkeyPrefix = HotkeyPrefix.Show
             If ctrlTab.Enabled = True Then
                 If ctrlTab Is Me.SelectedTab Then
-                    BrushBackColor.Color = m_SelectedTabPageForeColor
+                    textBrush.Color = m_SelectedTabPageForeColor
                 Else
-                    BrushBackColor.Color = m_TabPageForeColor
+                    textBrush.Color = m_TabPageForeColor
                 End If
 
-                ControlGraphics.DrawString(ctrlTab.Text, Me.Font, BrushBackColor, txtBounds, fmText)
+                ControlGraphics.DrawString(ctrlTab.Text, Me.Font, textBrush, txtBounds, fmText)
             Else
                 ' Disabled tabs ignore the fore colours and are drawn etched from the control's
                 ' BackColor.
@@ -315,7 +312,7 @@ Partial Public Class TabControl
         Next
 
         cm1 = Nothing
-        BrushBackColor.Dispose()
+        textBrush.Dispose()
         imgAttr.Dispose()
 
     End Sub
@@ -473,7 +470,7 @@ Partial Public Class TabControl
     Private Sub Highlight(ByVal myObject As Object, ByVal myEventArgs As EventArgs) Handles HighLightTimer.Tick
         'fade to 37.52.63
 
-        Dim m1, m2, m3, m4 As Single
+        Dim redOffset, greenOffset, blueOffset, alphaOffset As Single
 
         ' R drives the fade, and G and B move in proportion so all three arrive together. With a
         ' step of 20, R goes 0, 20, 40, overshooting 37, while G rises about 28.1 and B about 34.1
@@ -488,15 +485,15 @@ Partial Public Class TabControl
 
 
         ' For example, R at 40 adds 40 / 255, about 0.157, to red.
-        m1 = tmp_R / 255
-        m2 = tmp_G / 255
-        m3 = tmp_B / 255
+        redOffset = tmp_R / 255
+        greenOffset = tmp_G / 255
+        blueOffset = tmp_B / 255
 
-        m4 = 0
+        alphaOffset = 0
 
         ' The fifth row of a ColorMatrix is an offset added to each channel on the 0-1 scale, so
-        ' this lightens the hovered tab by adding colour. m4 at 0 leaves alpha unchanged.
-        cmNormal = New ColorMatrix(New Single()() {New Single() {1, 0, 0, 0, 0}, New Single() {0, 1, 0, 0, 0}, New Single() {0, 0, 1, 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {m1, m2, m3, m4, 1}})
+        ' this lightens the hovered tab by adding colour. alphaOffset at 0 leaves alpha unchanged.
+        cmNormal = New ColorMatrix(New Single()() {New Single() {1, 0, 0, 0, 0}, New Single() {0, 1, 0, 0, 0}, New Single() {0, 0, 1, 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {redOffset, greenOffset, blueOffset, alphaOffset, 1}})
 
         Invalidate()
     End Sub
@@ -505,7 +502,7 @@ Partial Public Class TabControl
 
         'fade to normal
 
-        Dim m1, m2, m3, m4 As Single
+        Dim redOffset, greenOffset, blueOffset, alphaOffset As Single
 
         ' Counting back from 40 takes two ticks, 20 then 0. The stop check runs on the tick after
         ' R reaches 0, and that tick still rebuilds the matrix and repaints.
@@ -518,13 +515,13 @@ Partial Public Class TabControl
         End If
 
 
-        m1 = tmp_R / 255
-        m2 = tmp_G / 255
-        m3 = tmp_B / 255
+        redOffset = tmp_R / 255
+        greenOffset = tmp_G / 255
+        blueOffset = tmp_B / 255
 
-        m4 = 0
+        alphaOffset = 0
 
-        cmNormal = New ColorMatrix(New Single()() {New Single() {1, 0, 0, 0, 0}, New Single() {0, 1, 0, 0, 0}, New Single() {0, 0, 1, 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {m1, m2, m3, m4, 1}})
+        cmNormal = New ColorMatrix(New Single()() {New Single() {1, 0, 0, 0, 0}, New Single() {0, 1, 0, 0, 0}, New Single() {0, 0, 1, 0, 0}, New Single() {0, 0, 0, 1, 0}, New Single() {redOffset, greenOffset, blueOffset, alphaOffset, 1}})
         Invalidate()
 
     End Sub
