@@ -27,18 +27,18 @@ Public Class AdvancedForm
 
     Private Sub btnInstall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInstall.Click
         ' Proverka dali ima nedopustimi simvoli vo patekata
-        Dim izbraniSimvoli As Char() = IO.Path.GetInvalidPathChars()
-        Dim izbraniSimvoli2 As Char() = {"/"c, "*"c, "?"c, "<"c, ">"c, "|"c}
+        Dim invalidChars As Char() = IO.Path.GetInvalidPathChars()
+        Dim additionalInvalidChars As Char() = {"/"c, "*"c, "?"c, "<"c, ">"c, "|"c}
         ' The character checks run before the folder is created, so a rejected path never leaves a
         ' folder behind. The second list rejects its characters even where the first does not.
-        For Each simvol As Char In izbraniSimvoli
-            If Me.tbPath.Text.Contains(simvol) Then
+        For Each ch As Char In invalidChars
+            If Me.tbPath.Text.Contains(ch) Then
                 MIMessageBox.Show(My.Resources.Resources.strInvalidCharacters, My.Resources.Resources.strErrorCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Exclamation)
                 Exit Sub
             End If
         Next
-        For Each simvol As Char In izbraniSimvoli2
-            If Me.tbPath.Text.Contains(simvol) Then
+        For Each ch As Char In additionalInvalidChars
+            If Me.tbPath.Text.Contains(ch) Then
                 MIMessageBox.Show(My.Resources.Resources.strInvalidCharacters, My.Resources.Resources.strErrorCaption, MIMessageBox.MIMessageBoxButtons.OK, MIMessageBox.MIMessageBoxIcon.Exclamation)
                 Exit Sub
             End If

@@ -160,7 +160,7 @@ Public Class ChooseFolderForm
                 If e.Label Is Nothing Then
                     newFolderName = lvFolders.SelectedItems(0).Text
                 Else
-                    newFolderName = e.Label.ToString
+                    newFolderName = e.Label
                 End If
                 ' An existing name is rejected and editing restarts, except for the free name
                 ' proposed by CreateNewFolder in any letter case.
@@ -189,7 +189,7 @@ Public Class ChooseFolderForm
             Else
                 Try
                     If Not e.Label Is Nothing Then
-                        Directory.Move(Path.Combine(Directory.GetCurrentDirectory, oldName), Path.Combine(Directory.GetCurrentDirectory, e.Label.ToString))
+                        Directory.Move(Path.Combine(Directory.GetCurrentDirectory, oldName), Path.Combine(Directory.GetCurrentDirectory, e.Label))
                     End If
                 Catch ex As IOException
                     e.CancelEdit = True
@@ -207,7 +207,7 @@ Public Class ChooseFolderForm
                     If e.Label Is Nothing Then
                         newFolderName = "New Folder"
                     Else
-                        newFolderName = e.Label.ToString
+                        newFolderName = e.Label
                     End If
                     lvFolders.Items(e.Item).Text = newFolderName
                     Directory.CreateDirectory(Path.Combine(Directory.GetCurrentDirectory, newFolderName))
@@ -236,7 +236,7 @@ Public Class ChooseFolderForm
             ' The indent string holds only spaces. MeasureTrailingSpaces makes them count toward
             ' the width; without it the indent would measure near zero.
             Dim measureFormat As New StringFormat(StringFormatFlags.MeasureTrailingSpaces)
-            Dim tmp As SizeF = e.Graphics.MeasureString(ci.Spaces, cbDrives.Font, 500, measureFormat)
+            Dim indentSize As SizeF = e.Graphics.MeasureString(ci.Spaces, cbDrives.Font, 500, measureFormat)
             measureFormat.Dispose()
             Dim textBrush As New SolidBrush(e.ForeColor)
             ' The closed box shows the item trimmed, with its icon at the left edge.
@@ -261,10 +261,10 @@ Public Class ChooseFolderForm
                         Else
                             img = 1
                         End If
-                        ilCombo.Draw(e.Graphics, CInt(e.Bounds.X + 1 + tmp.Width), e.Bounds.Y, img)
+                        ilCombo.Draw(e.Graphics, CInt(e.Bounds.X + 1 + indentSize.Width), e.Bounds.Y, img)
                         e.Graphics.DrawString(ci.Text, cbDrives.Font, textBrush, e.Bounds.X + ilCombo.ImageSize.Width, e.Bounds.Y)
                     Else
-                        ilCombo.Draw(e.Graphics, CInt(e.Bounds.X + 1 + tmp.Width - 5), e.Bounds.Y, img)
+                        ilCombo.Draw(e.Graphics, CInt(e.Bounds.X + 1 + indentSize.Width - 5), e.Bounds.Y, img)
                         e.Graphics.DrawString(ci.Text, cbDrives.Font, textBrush, e.Bounds.X + ilCombo.ImageSize.Width, e.Bounds.Y)
                     End If
                 End If
@@ -310,7 +310,7 @@ Public Class ChooseFolderForm
     ''' "C:\Program Files\Telbebex\"), and selects the last row.
     ''' </summary>
     Private Sub FillDrives()
-        Dim ci As New ComboItem
+        Dim ci As ComboItem
         If Not noupd Then
             cbDrives.Items.Clear()
             Dim drives As IO.DriveInfo() = IO.DriveInfo.GetDrives()
@@ -348,8 +348,7 @@ Public Class ChooseFolderForm
                     End If
                 Next
             Else
-                Dim cbitem As New ComboItem
-                For Each cbitem In cbDrives.Items
+                For Each cbitem As ComboItem In cbDrives.Items
                     If cbitem.FullPath.ToLower = Directory.GetCurrentDirectory.ToLower Then
                         noupd = True
                         cbDrives.SelectedItem = cbitem

@@ -241,10 +241,10 @@ Public Class MIMessageBox
         bHaveOwner = False
         pLogoForm = Nothing
 
-        Dim m_Control As Control
-        For Each m_Control In m_MessageBoxForm.Controls
-            m_Control.Visible = False
-            m_Control.Tag = ""
+        Dim ctrl As Control
+        For Each ctrl In m_MessageBoxForm.Controls
+            ctrl.Visible = False
+            ctrl.Tag = ""
         Next
     End Sub
 #End Region
@@ -329,8 +329,8 @@ Public Class MIMessageBox
         Dim Count As Integer
         Dim linecount As Integer
         For i = 0 To Text.Length - 1
-            If Text(i) = CChar(Chr(13)) Or i = Text.Length - 1 Then
-                If Text(i) = CChar(Chr(13)) Then
+            If Text(i) = Chr(13) Or i = Text.Length - 1 Then
+                If Text(i) = Chr(13) Then
                     temps = Text.Substring(beginstring, i + 1 - beginstring)
                 Else
                     temps = Text.Substring(beginstring, i - beginstring + 1)
@@ -342,7 +342,7 @@ Public Class MIMessageBox
                 linecount = 1
                 If MessageSize.Width > 500 Then
                     Dim words() As String
-                    words = temps.Split(CChar(" "))
+                    words = temps.Split(" "c)
                     Dim s As String = ""
                     Dim j As Integer
                     For j = 0 To words.Length - 1
@@ -499,17 +499,17 @@ Public Class MIMessageBox
                 End If
         End Select
 
-        Dim m_Control As Control
-        Dim m_Top As Integer = m_MessageBoxForm.chbMessage.Top + m_MessageBoxForm.chbMessage.Height
+        Dim ctrl As Control
+        Dim buttonTop As Integer = m_MessageBoxForm.chbMessage.Top + m_MessageBoxForm.chbMessage.Height
         ' The Offset gap is added only when a checkbox is shown. PlaceCheckbox sets its height to
         ' 0 when it has no text.
-        If m_MessageBoxForm.chbMessage.Height > 0 Then m_Top = m_Top + Offset
-        For Each m_Control In m_MessageBoxForm.Controls
-            If TypeOf m_Control Is System.Windows.Forms.Button Then
+        If m_MessageBoxForm.chbMessage.Height > 0 Then buttonTop = buttonTop + Offset
+        For Each ctrl In m_MessageBoxForm.Controls
+            If TypeOf ctrl Is System.Windows.Forms.Button Then
                 ' This is a reference test against the "" literal from SetDefaultValues. Every
                 ' button gets the same Top, hidden or not, and ResizeForm relies on that.
-                If Not m_Control.Tag Is "" Then m_Control.Visible = True
-                m_Control.Top = m_Top
+                If Not ctrl.Tag Is "" Then ctrl.Visible = True
+                ctrl.Top = buttonTop
             End If
         Next
 
@@ -540,14 +540,14 @@ Public Class MIMessageBox
             FormWidth = m_MessageBoxForm.chbMessage.Width
         End If
 
-        Dim m_Control As Control
+        Dim ctrl As Control
         Dim ButtonWidth As Integer = 0
 
         '5. Широчина, според бутоните
-        For Each m_Control In m_MessageBoxForm.Controls
-            If TypeOf m_Control Is System.Windows.Forms.Button Then
-                If Not m_Control.Tag Is "" Then
-                    ButtonWidth += m_Control.Width + 6
+        For Each ctrl In m_MessageBoxForm.Controls
+            If TypeOf ctrl Is System.Windows.Forms.Button Then
+                If Not ctrl.Tag Is "" Then
+                    ButtonWidth += ctrl.Width + 6
                 End If
             End If
         Next
@@ -565,10 +565,10 @@ Public Class MIMessageBox
         m_MessageBoxForm.Width += 24
         ' Slot positions assume every visible button has the same width. Example: form 261 wide,
         ' buttons 237 in total and 75 each give slot 2 a left of 12 + 81 - 1 = 92.
-        For Each m_Control In m_MessageBoxForm.Controls
-            If TypeOf m_Control Is System.Windows.Forms.Button Then
-                If Not m_Control.Tag Is "" Then
-                    m_Control.Left = CInt((m_MessageBoxForm.Width - ButtonWidth) / 2) + (CInt(m_Control.Tag) - 1) * (6 + m_Control.Width) - 1
+        For Each ctrl In m_MessageBoxForm.Controls
+            If TypeOf ctrl Is System.Windows.Forms.Button Then
+                If Not ctrl.Tag Is "" Then
+                    ctrl.Left = CInt((m_MessageBoxForm.Width - ButtonWidth) / 2) + (CInt(ctrl.Tag) - 1) * (6 + ctrl.Width) - 1
                 End If
             End If
         Next
