@@ -272,7 +272,7 @@ Module Main
 
         If (My.Application.CommandLineArgs.Count > 0) Then
             If My.Application.CommandLineArgs(0).Contains("/lang=") Then
-                Dim language As String = CStr(My.Application.CommandLineArgs(0)).Replace("/lang=", "")
+                Dim language As String = My.Application.CommandLineArgs(0).Replace("/lang=", "")
                 Select Case language
                     Case "1026" ' Bulgarian
                         lngCulture = New System.Globalization.CultureInfo("bg-bg")
@@ -435,17 +435,17 @@ Module Main
         Dim permissions As New Process
         Dim tempFile = IO.Path.GetTempFileName()
         Dim os As OSVersion = GetOSVersion()
-        Dim oldICacls As Boolean = True
+        Dim useICacls As Boolean = True
         Dim arg As String = String.Empty
         Dim res As String = String.Empty
 
         Console.WriteLine(CType(os, Byte))
 
-        If (os = OSVersion.Unknown) Or (CType(os, Byte) >= 10) Then
+        If (os = OSVersion.Unknown) Or (os >= OSVersion.WindowsVista) Then
             permissions.StartInfo.FileName = "iCACLS"
         Else
             permissions.StartInfo.FileName = "CACLS"
-            oldICacls = False
+            useICacls = False
         End If
 
         permissions.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -459,7 +459,7 @@ Module Main
             sw.WriteLine("USERS")
             For Each directory In dirs
                 Try
-                    If oldICacls Then
+                    If useICacls Then
                         arg = " """ & directory & """ /grant *S-1-5-32-545:(OI)(CI)(F) /T"
                     Else
                         arg = " """ & directory & """ /e /t /p ""Users"":F"
@@ -491,7 +491,7 @@ Module Main
             sw.WriteLine("USER")
             For Each directory In dirs
                 Try
-                    If oldICacls Then
+                    If useICacls Then
                         arg = " """ & directory & """ /grant """ & Environment.UserName & """:(OI)(CI)(F) /T"
                     Else
                         arg = " """ & directory & """ /e /t /p """ & Environment.UserName & """:F"
@@ -566,15 +566,15 @@ Module Main
             Dim confPath As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "Telbebex\Device Test Tool\DeviceTestTool.config")
 
             If IO.File.Exists(confPath) Then
-                Dim di As New IO.DirectoryInfo(confPath)
-                Dim sec As System.Security.AccessControl.DirectorySecurity = di.GetAccessControl
+                Dim confInfo As New IO.DirectoryInfo(confPath)
+                Dim sec As System.Security.AccessControl.DirectorySecurity = confInfo.GetAccessControl
                 sec.AddAccessRule(New System.Security.AccessControl.FileSystemAccessRule(New Security.Principal.SecurityIdentifier(System.Security.Principal.WellKnownSidType.WorldSid, Nothing),
                                   System.Security.AccessControl.FileSystemRights.FullControl,
                                   System.Security.AccessControl.InheritanceFlags.ContainerInherit Or System.Security.AccessControl.InheritanceFlags.ObjectInherit,
                                   System.Security.AccessControl.PropagationFlags.NoPropagateInherit,
                                   System.Security.AccessControl.AccessControlType.Allow))
 
-                di.SetAccessControl(sec)
+                confInfo.SetAccessControl(sec)
             End If
         Catch ex As Exception
         End Try
@@ -586,7 +586,6 @@ Module Main
 
             Dim wSecurity As New System.Security.AccessControl.RegistrySecurity
             Dim rAcc As System.Security.AccessControl.RegistryAccessRule
-            Dim oSecurity As New System.Security.AccessControl.RegistrySecurity
 
             Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Telbebex", _
                                                                          RegistryKeyPermissionCheck.ReadWriteSubTree, _
