@@ -45,7 +45,7 @@ Partial Public Class InstallButton
    Private Shared G_value As Single = 15
    Private Shared B_value As Single = 20
 
-   Private m_ControlDisabledColor As Color = Color.FromArgb(-6175776)
+   Private m_ControlDisabledColor As Color = Color.FromArgb(&HFFA1C3E0)
    Private m_ForeColor As Color = Color.FromArgb(23, 146, 94)
 
    Private tmp_R As Single
